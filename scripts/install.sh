@@ -1,0 +1,14 @@
+#!/usr/bin/env bash
+# Installs what the project needs and the machine lacks: Debian's packages, then NuGet's through dotnet restore.
+set -euo pipefail
+source "$(dirname "$0")/config.sh"
+packages=(mono-complete mariadb-server mono-fastcgi-server4 nginx-light)
+missing=()
+for p in "${packages[@]}"; do
+  dpkg-query -W -f='${Status}' "$p" 2>/dev/null | grep -q "install ok installed" || missing+=("$p")
+done
+if [ ${#missing[@]} -gt 0 ]; then
+  apt-get update -qq
+  DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${missing[@]}" >/dev/null
+fi
+dotnet restore "$ROOT/tests/Tests.vbproj" >/dev/null

@@ -1,0 +1,9 @@
+Imports Cylaza.Mediware.CAS.Domain
+
+Namespace Cylaza.Mediware.CAS.Core
+    Public Class SettingsBLL
+        Public Function GetHospitalSettings() As HospitalSettingsDto
+            Return New HospitalSettingsDto()
+        End Function
+    End Class
+End Namespace
