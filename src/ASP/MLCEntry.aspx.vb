@@ -9,6 +9,7 @@ Namespace ASP
     ''' </summary>
     Public Class op_mlcentry_aspx
         Inherits Global.MLCEntry
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
 
