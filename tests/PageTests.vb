@@ -120,6 +120,18 @@ Public Class PageTests
     End Sub
 
     <Fact>
+    Public Sub EveryAddressThatTheHeadNamesIsServed()
+        Dim site As SiteClient = SiteClient.SignedIn("ADMIN", "H01").Open(PagePath)
+        Dim head As String = site.Html.Substring(0, site.Html.IndexOf("</head>"))
+        Dim addresses = Text.RegularExpressions.Regex.Matches(head, "(?:href|src)=""([^""]+)""").Cast(Of Text.RegularExpressions.Match)().Select(Function(m) m.Groups(1).Value).ToList()
+        Assert.Equal(11, addresses.Count)
+        For Each address As String In addresses
+            Dim path As String = New Uri(New Uri("http://site" & PagePath), address).PathAndQuery
+            Assert.Equal(path & " " & HttpStatusCode.OK.ToString(), path & " " & site.Send(HttpMethod.Get, path).StatusCode.ToString())
+        Next
+    End Sub
+
+    <Fact>
     Public Sub IsEmailAcceptsAnAddressAndRefusesTextWithoutAt()
         Dim domain As AppDomain = AppDomain.CreateDomain("IsEmail", Nothing, AppDomain.CurrentDomain.SetupInformation)
         Try
