@@ -1,17 +1,10 @@
 #!/usr/bin/env bash
 # Starts MariaDB on this machine (data folder initialised on first use) and loads db/schema.sql and
-# db/data.sql into a new database. "db.sh stop" stops it.
+# db/data.sql into a new database. scripts/stop.sh stops it.
 set -euo pipefail
 source "$(dirname "$0")/config.sh"
 mkdir -p "$RUN_DIR"
 sql() { mysql --protocol=socket --socket="$DB_SOCKET" -uroot "$@"; }
-if [ "${1:-start}" = stop ]; then
-  pid=$(cat "$RUN_DIR/mariadb.pid" 2>/dev/null || true)
-  if [ -n "$pid" ] && kill "$pid" 2>/dev/null; then
-    while kill -0 "$pid" 2>/dev/null; do sleep 0.2; done
-  fi
-  exit 0
-fi
 if [ ! -d "$DB_DATA/mysql" ]; then
   mysql_install_db --user=root --datadir="$DB_DATA" >"$RUN_DIR/mariadb-install.log" 2>&1
 fi
