@@ -490,6 +490,7 @@ Public Class MLCEntry
                 txtPatientID.Focus()
                 Return False
             Else
+                If (ValidationForPt() = False) Then Return False
                 objMLC.PtNo = txtPatientID.Value
             End If
 
@@ -558,6 +559,7 @@ Public Class MLCEntry
                 Dim MlsNo As String
                 MlsNo = objRegBLL.GetMLCNo()
                 txtMlcNo.Value = MlsNo
+                hidPrevSlno.Value = String.Empty
                 DisableFileds()
                 txtDTExam.Value = DateTime.Now.ToString("dd/MM/yyyy hh:mm:ss tt", CultureInfo.InvariantCulture)
             Else

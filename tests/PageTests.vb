@@ -82,7 +82,11 @@ Public Class PageTests
         Dim site As SiteClient = SiteClient.SignedIn("ADMIN", "H01").Open(PagePath).SearchPatient("OP1001")
         Dim number As String = site.ValueOf("txtMlcNo")
 
-        site.PostBack(SaveFields(place:=""))
+        site.PostBack(New Dictionary(Of String, String)(SaveFields()) From {{"txtPatientID", "OP1004"}})
+        Assert.Contains(Warning("The patient is blocked."), site.Html)
+        Assert.Null(StoredEntry(number))
+
+        site.PostBack(New Dictionary(Of String, String)(SaveFields(place:="")) From {{"txtPatientID", "OP1001"}})
         Assert.Contains(Warning("Enter Place of Incident Occured"), site.Html)
         Assert.Null(StoredEntry(number))
 
@@ -112,6 +116,10 @@ Public Class PageTests
         Assert.Contains("ShowError('Info','Data saved successfully')", site.Html)
         Assert.Equal("Bus stand", StoredEntry(number)("MLC_PLACE"))
         Assert.Equal((CInt(number) + 1).ToString(), _registration.GetMLCNo())
+
+        site.SearchPatient("OP1001").PostBack(SaveFields(place:="Harbour"))
+        Assert.Equal("Bus stand", StoredEntry(number)("MLC_PLACE"))
+        Assert.Equal("Harbour", StoredEntry((CInt(number) + 1).ToString())("MLC_PLACE"))
 
         SqlHelper.ExecuteNonQuery("INSERT IGNORE INTO user_rights (US_CODE, UR_MODULE, UR_FORM, HO_CODE, UR_ADD, UR_EDIT, UR_DELETE) VALUES (@user, 'OP', 'MLCENTRY', 'H01', 'Y', 'N', 'N')",
                                   New MySqlParameter("@user", "NURSE"))
