@@ -83,7 +83,6 @@ Public Class MLCEntry
 
             Dim _objgen As New GenFunction
             Dim objRegBLL As New RegistrationBLL
-            Dim objLdBLL As New LeadManagementBLL
 
             _objgen.CheckSession()
             uscode = Session("UserCode").ToString()
@@ -99,9 +98,6 @@ Public Class MLCEntry
                 cmbGender.SelectedValue = sexvar
             End If
 
-            Dim objSalutation As New SalutationBLL()
-            Dim objsettings As New SettingsBLL()
-            Dim dt As New DataTable
             Dim dtSalutation As New DataTable
             Dim dtDoctor As New DataTable
             Dim dtMlc As New DataTable
@@ -159,15 +155,11 @@ Public Class MLCEntry
 
     End Sub
     Private Sub EditDelRights()
-        Dim objMenuBLL As New MenuBLL()
-        Dim dtUserRights As New DataTable
-        Dim strinactive As String = ""
         If hidPrevSlno.Value <> "" Then
 
             btSave.Visible = False
 
         End If
-        Dim Rights As New StringBuilder()
         Dim cr As New UserRightsDto()
         Dim _userDAL As New UserProfileDAL()
         Dim [Module] As String = Request("Module")
@@ -241,7 +233,6 @@ Public Class MLCEntry
     End Sub
     Private Function ValidationForPt() As Boolean
         Try
-            Dim objPtBLL As New PatientBLL()
             Dim objRegBLL As New RegistrationBLL
             Dim strOpno As String = objRegBLL.CheckValidOpNumber(txtPatientID.Value)
             If strOpno = "False" Or strOpno = "0" Then
@@ -253,7 +244,6 @@ Public Class MLCEntry
 
 
             Dim strdead As String
-            Dim deadvalue As Boolean = False
             strdead = ""
             strdead = objRegBLL.CheckDeathOfPatient(txtPatientID.Value, 0)
 
@@ -294,13 +284,9 @@ Public Class MLCEntry
         Dim objPtBLL As New PatientBLL()
         Dim objRegBLL As New RegistrationBLL()
         Dim dtpatient As New DataTable
-        Dim dtnextofkin As New DataTable
-        Dim objPtDTO As New PatientDto()
         Dim _genfun As New GenFunction
         Dim ResultstrHospital As New HospitalSettingsDto
         Dim objHospital As New SettingsBLL()
-        Dim reg As Boolean
-        Dim str As String = ""
 
 
         Try
@@ -389,8 +375,7 @@ Public Class MLCEntry
             Me._genfun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , " & "Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
 
         End Try
-        reg = True
-        Return reg
+        Return True
     End Function
     Private Sub DisableFileds()
         txtAddress1.Disabled = True
@@ -476,10 +461,6 @@ Public Class MLCEntry
     End Function
     Private Function SavePage() As Boolean
         Dim objMLC As New MLCEntryDto()
-        Dim objSettingsBLL As New SettingsBLL()
-        Dim objResultdto As New ReceiptDTO()
-        Dim objGenFun As New GenFunction
-        Dim _dtSearch As New System.Data.DataTable
         Dim objRegBLL As RegistrationBLL = New RegistrationBLL()
         Dim ack As Boolean = False
         Dim Type As String = "A"
@@ -534,11 +515,8 @@ Public Class MLCEntry
             objMLC.MLC_PLACE = txtplace.Value.Replace("'", "")
 
             objMLC.MLC_BROUGHT = txtdescription.Value.Replace("'", "")
-            Dim dth As String
-            dth = txtDTExam.Value
             _genfun.ConvertToDate(txtDTExam.Value, objMLC.MLD_ARRIVAL, "dd/MM/yyyy hh:mm:ss tt")
 
-            Dim dtregs As String = txtRegDate.Value
 
 
             If hidPrevSlno.Value <> "" Then
@@ -574,7 +552,6 @@ Public Class MLCEntry
         Return True
     End Function
     Protected Sub btSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btSave.ServerClick
-        Dim _genfun As New GenFunction
         SavePage()
     End Sub
 
